@@ -26,6 +26,7 @@ Public Class ShowHelp
     ''' Keep the field order: CreateProcess fills this object in the native layout, with two handles
     ''' followed by the process and thread ids.
     ''' </summary>
+    <StructLayout(LayoutKind.Sequential)> _
     Public Class ProcessInfo
         Public hProcess, hThread As IntPtr
         Public ProcessId, ThreadId As Integer

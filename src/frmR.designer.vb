@@ -24,7 +24,7 @@ Partial Class frmR
         'cmdHowTo
         '
         Me.cmdHowTo.Location = New System.Drawing.Point(80, 6)
-        Me.cmdHowTo.Size = New System.Drawing.Size(152, 20)
+        Me.cmdHowTo.Size = New System.Drawing.Size(152, 24)
         Me.cmdHowTo.Text = "How to Register"
         '
         'lblSerial

@@ -51,7 +51,7 @@ Partial Class frmTrial
 		Me.lblRunTimesLeft.Font = New System.Drawing.Font("Verdana", 15.75!, System.Drawing.FontStyle.Bold)
 		Me.lblRunTimesLeft.ForeColor = System.Drawing.Color.Red
 		Me.lblRunTimesLeft.Location = New System.Drawing.Point(80, 100)
-		Me.lblRunTimesLeft.Size = New System.Drawing.Size(64, 24)
+		Me.lblRunTimesLeft.Size = New System.Drawing.Size(64, 28)
 		Me.lblRunTimesLeft.Text = "9"
 		Me.lblRunTimesLeft.TextAlign = System.Drawing.ContentAlignment.TopCenter
 		'
