@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' The program's start and main window. It loads the messages, runs the trial check, and keeps the
 ''' game settings and the score that its dialogs change.
@@ -24,8 +22,8 @@ Public Class frmMain
 	''' <summary>
 	''' The program's folder, ending in a separator.
 	''' </summary>
-	Public Shared strAppDir As String = IO.Path.GetDirectoryName([Assembly].GetExecutingAssembly().Location) & IO.Path.DirectorySeparatorChar
-	Public Shared strAssemblyName As String = [Assembly].GetExecutingAssembly().GetName().Name
+	Public Shared strAppDir As String = IO.Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location) & IO.Path.DirectorySeparatorChar
+	Public Shared strAssemblyName As String = Reflection.Assembly.GetExecutingAssembly().GetName().Name
 
 	Private Const RegPath As String = "SOFTWARE\Microsoft\Windows CE Services\sb"
 	Private Const LanguageFile As String = "english.lng"

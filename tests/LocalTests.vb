@@ -1,13 +1,10 @@
-Imports System.IO
-Imports System.Text
-
 Public Class LocalTests
 
 	<Fact>
 	Public Sub TheFirstLineNamesTheEncodingOfTheFile()
 		Dim path As String = IO.Path.GetTempFileName()
 		Try
-			File.WriteAllText(path, "windows-1251" & vbCrLf & "Игра" & vbCrLf & "Новая игра" & vbCrLf, Encoding.GetEncoding(1251))
+			File.WriteAllText(path, "windows-1251" & vbCrLf & "Игра" & vbCrLf & "Новая игра" & vbCrLf, Text.Encoding.GetEncoding(1251))
 			Local.GetMessagesFromFile(path)
 			Assert.Equal("Игра", Local.GetMessage(Local.Messages.msg_mnuGame))
 			Assert.Equal("Новая игра", Local.GetMessage(Local.Messages.msg_mnuGameNew))

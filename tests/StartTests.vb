@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 Public Class StartTests
 
 	' A stored count of 3: "53", units 3, "4", tens 0, "1234".
@@ -9,7 +7,7 @@ Public Class StartTests
 	''' The ending that frmQuestion counts as right for the saying it shows.
 	''' </summary>
 	Friend Shared Function RightEnding(ByVal q As frmQuestion) As String
-		Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+		Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
 		Dim cur As Integer = CInt(GetType(frmQuestion).GetField("m_curQuestion", flags).GetValue(q))
 		Dim entry As Object = CType(GetType(frmQuestion).GetField("Questions", flags).GetValue(q), Array).GetValue(cur)
 		Return CStr(entry.GetType.GetField("theAnswer").GetValue(entry))

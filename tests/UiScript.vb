@@ -1,6 +1,3 @@
-Imports System.Collections.Generic
-Imports System.Linq
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
@@ -12,10 +9,9 @@ Friend Class UiScript
 	Private ReadOnly m_steps As New List(Of KeyValuePair(Of String, Action(Of Form)))
 	Private m_error As Exception
 
-	Friend Function [When](ByVal formType As String, ByVal act As Action(Of Form)) As UiScript
+	Friend Sub [When](ByVal formType As String, ByVal act As Action(Of Form))
 		m_steps.Add(New KeyValuePair(Of String, Action(Of Form))(formType, act))
-		Return Me
-	End Function
+	End Sub
 
 	Friend Sub Run(ByVal start As Action)
 		Dim deadline As Date = Now.AddSeconds(20)
