@@ -44,16 +44,13 @@ Public Class DialogTests
 	Public Sub Quiz_OnlyTheRightEndingIsRight()
 		Dim right As New frmQuestion
 		right.Show()
-		Dim answer As String = StartTests.RightEnding(right)
-		Dim buttons() As Button = {right.cmdAnswer1, right.cmdAnswer2, right.cmdAnswer3, right.cmdAnswer4}
-		Array.Find(buttons, Function(b) b.Text = answer).PerformClick()
+		StartTests.RightButton(right).PerformClick()
 		Assert.True(right.RightAnswer)
 
 		Dim wrong As New frmQuestion
 		wrong.Show()
-		answer = StartTests.RightEnding(wrong)
-		buttons = New Button() {wrong.cmdAnswer1, wrong.cmdAnswer2, wrong.cmdAnswer3, wrong.cmdAnswer4}
-		Array.Find(buttons, Function(b) b.Text <> answer).PerformClick()
+		Dim rightButton As Button = StartTests.RightButton(wrong)
+		Array.Find(New Button() {wrong.cmdAnswer1, wrong.cmdAnswer2, wrong.cmdAnswer3, wrong.cmdAnswer4}, Function(b) b.Text <> rightButton.Text).PerformClick()
 		Assert.False(wrong.RightAnswer)
 	End Sub
 End Class

@@ -4,13 +4,14 @@ Public Class StartTests
 	Private Const ThreeRuns As String = "533401234"
 
 	''' <summary>
-	''' The ending that frmQuestion counts as right for the saying it shows.
+	''' The button that shows the ending frmQuestion counts as right for the saying on screen.
 	''' </summary>
-	Friend Shared Function RightEnding(ByVal q As frmQuestion) As String
+	Friend Shared Function RightButton(ByVal q As frmQuestion) As Button
 		Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
 		Dim cur As Integer = CInt(GetType(frmQuestion).GetField("m_curQuestion", flags).GetValue(q))
 		Dim entry As Object = CType(GetType(frmQuestion).GetField("Questions", flags).GetValue(q), Array).GetValue(cur)
-		Return CStr(entry.GetType.GetField("theAnswer").GetValue(entry))
+		Dim right As String = CStr(entry.GetType.GetField("theAnswer").GetValue(entry))
+		Return Array.Find(New Button() {q.cmdAnswer1, q.cmdAnswer2, q.cmdAnswer3, q.cmdAnswer4}, Function(b) b.Text = right)
 	End Function
 
 	<Fact>
@@ -64,13 +65,7 @@ Public Class StartTests
 									   m.mnuGameNew.PerformClick()
 									   m.mnuGameExit.PerformClick()
 								   End Sub)
-			script.When("frmQuestion", Sub(f)
-										   Dim q As frmQuestion = CType(f, frmQuestion)
-										   Dim right As String = RightEnding(q)
-										   For Each b As Button In New Button() {q.cmdAnswer1, q.cmdAnswer2, q.cmdAnswer3, q.cmdAnswer4}
-											   If b.Text = right Then b.PerformClick() : Exit For
-										   Next
-									   End Sub)
+			script.When("frmQuestion", Sub(f) RightButton(CType(f, frmQuestion)).PerformClick())
 			script.When("frmNewGame", Sub(f)
 										  Dim ng As frmNewGame = CType(f, frmNewGame)
 										  ng.rbtHard.Checked = True
