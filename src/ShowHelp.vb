@@ -17,7 +17,11 @@ Public Class ShowHelp
         lret = CreateProcess(ExeName, CmdLine, IntPtr.Zero, IntPtr.Zero, _
                                      0, 0, IntPtr.Zero, IntPtr.Zero, b, pi)
 
-        ' Callers always get True, whatever CreateProcess returned.
+        ' False when the program could not be started. Its process and thread handles are not
+        ' needed here, so they are closed.
+        If lret = 0 Then Return False
+        CloseHandle(pi.hProcess)
+        CloseHandle(pi.hThread)
         Return True
 
     End Function

@@ -72,10 +72,8 @@ Public Class frmQuestion
 
         'Shuffle up the answers
         For x As Integer = 0 To theAnswers.Length - 1
-            ' Swaps each slot with any slot, itself included. Example: draws 3, 0, 2, 1 turn {A1,
-            ' A2, A3, Right} into {Right, A2, A3, A1}, then {A2, Right, A3, A1}, then no change,
-            ' then {A2, A1, A3, Right}, leaving the right answer on the fourth button again.
-            q2 = myRand.Next(theAnswers.Length)
+            ' Swaps each slot with itself or a later slot, so every order is equally likely.
+            q2 = myRand.Next(x, theAnswers.Length)
 
             temp = theAnswers(x)
             theAnswers(x) = theAnswers(q2)

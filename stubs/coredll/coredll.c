@@ -2,8 +2,8 @@
  * Stand-in for Windows CE's system library coredll.dll, built as libcoredll.so and reached
  * through the dllmap in App.config. It holds only the entry points that SlyBalls calls:
  * the device ID (from this machine's own id), MD5 through OpenSSL's libcrypto behind the
- * CryptoAPI calls, CreateProcess on a program found on PATH, and the input panel, which
- * this machine does not have.
+ * CryptoAPI calls, CreateProcess on a program found on PATH with CloseHandle for the handles
+ * it gives, and the input panel, which this machine does not have.
  */
 #include <spawn.h>
 #include <stdint.h>
@@ -193,7 +193,31 @@ int CryptDestroyHash(int hHash)
     return TRUE;
 }
 
-/* ---- CreateProcess ---- */
+/* ---- CreateProcess and CloseHandle: handles are small integers as above, each holding the
+   child's pid; a process gets one for itself and one for its thread ---- */
+
+static pid_t handles[SLOTS];
+
+static intptr_t new_handle(pid_t pid)
+{
+    int i;
+
+    for (i = 0; i < SLOTS; i++) {
+        if (!handles[i]) {
+            handles[i] = pid;
+            return i + 1;
+        }
+    }
+    return 0;
+}
+
+BOOL CloseHandle(intptr_t hObject)
+{
+    if (hObject < 1 || hObject > SLOTS || !handles[hObject - 1])
+        return FALSE;
+    handles[hObject - 1] = 0;
+    return TRUE;
+}
 
 typedef struct {
     intptr_t hProcess;
@@ -202,13 +226,15 @@ typedef struct {
     int32_t dwThreadId;
 } PROCESS_INFORMATION;
 
-/* Starts imageName, found on PATH, with the command line as its one argument. */
+/* Starts imageName, found on PATH, with the command line as its one argument. It fails when
+   no two handles are free. */
 int CreateProcess(const char *imageName, const char *cmdLine, void *lpProcessAttributes,
                   void *lpThreadAttributes, int bInheritHandles, int dwCreationFlags,
                   void *lpEnvironment, void *lpszCurrentDir, void *si, PROCESS_INFORMATION *pi)
 {
     char *argv[] = { (char *)imageName, (char *)cmdLine, NULL };
     pid_t pid;
+    int i, unused = 0;
 
     (void)lpProcessAttributes;
     (void)lpThreadAttributes;
@@ -217,14 +243,15 @@ int CreateProcess(const char *imageName, const char *cmdLine, void *lpProcessAtt
     (void)lpEnvironment;
     (void)lpszCurrentDir;
     (void)si;
-    if (imageName == NULL || posix_spawnp(&pid, imageName, NULL, NULL, argv, environ) != 0)
+    for (i = 0; i < SLOTS; i++)
+        unused += !handles[i];
+    if (imageName == NULL || pi == NULL || unused < 2
+        || posix_spawnp(&pid, imageName, NULL, NULL, argv, environ) != 0)
         return FALSE;
-    if (pi) {
-        pi->hProcess = pid;
-        pi->hThread = pid;
-        pi->dwProcessId = pid;
-        pi->dwThreadId = pid;
-    }
+    pi->hProcess = new_handle(pid);
+    pi->hThread = new_handle(pid);
+    pi->dwProcessId = pid;
+    pi->dwThreadId = pid;
     return TRUE;
 }
 
