@@ -68,7 +68,7 @@ Public Class frmNewGame
     End Property
 #End Region
 
-    Private Sub frmSpeed_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmNewGame_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = Local.GetMessage(Local.Messages.msg_mnuGameNew)
         rbtNoTime.Text = Local.GetMessage(Local.Messages.msg_LevelNoTime)
         rbtEasy.Text = Local.GetMessage(Local.Messages.msg_LevelEasy)
