@@ -4,11 +4,9 @@ Public Class ShowHelp
 
     Public Shared Function RunProcess(ByVal ExeName As String, ByVal CmdLine As String) As Boolean
 
-        Dim lWait As Integer = -1
         Dim pi As New ProcessInfo
         Dim lret As Integer
         Dim b() As Byte
-        Dim x As Integer = 0
 
         ReDim b(128)
 
