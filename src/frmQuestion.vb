@@ -56,7 +56,7 @@ Public Class frmQuestion
         ' Seeded from the tick count, so separate showings of the form normally get different
         ' picks.
         Dim myRand As New Random(Environment.TickCount)
-        Dim q2 As Integer
+        Dim swapWith As Integer
         Dim temp As String
 
         ' Next(n) returns 0 to n-1, here 0 to 49, so every entry up to 49 must be filled.
@@ -73,11 +73,11 @@ Public Class frmQuestion
         'Shuffle up the answers
         For x As Integer = 0 To theAnswers.Length - 1
             ' Swaps each slot with itself or a later slot, so every order is equally likely.
-            q2 = myRand.Next(x, theAnswers.Length)
+            swapWith = myRand.Next(x, theAnswers.Length)
 
             temp = theAnswers(x)
-            theAnswers(x) = theAnswers(q2)
-            theAnswers(q2) = temp
+            theAnswers(x) = theAnswers(swapWith)
+            theAnswers(swapWith) = temp
         Next
 
         'Update the controls
